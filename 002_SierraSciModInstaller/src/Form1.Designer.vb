@@ -170,6 +170,7 @@ Partial Class Form1
         Me.Controls.Add(Me.lblOriginalLocation)
         Me.Controls.Add(Me.txtSourceFolder)
         Me.Controls.Add(Me.Panel1)
+        Me.Font = New System.Drawing.Font("Segoe UI", 9.0!)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False

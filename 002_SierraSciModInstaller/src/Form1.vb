@@ -58,7 +58,7 @@ Public Class Form1
         Dim result As Boolean = True
         ' The "data" archive is looked up beside the executable rather than in the working
         ' directory.
-        Dim executingFile As String = Path.GetDirectoryName(Environment.ProcessPath)
+        Dim executingFile As String = Path.GetDirectoryName(Application.ExecutablePath)
         Dim sourceFolder As String = "data"
         Dim sourcePath As String = Path.Combine(executingFile, sourceFolder)
         If File.Exists(sourcePath) Then
@@ -122,7 +122,7 @@ Public Class Form1
 
     Private Sub btnBrowseSource_Click(sender As Object, e As EventArgs) Handles btnBrowseSource.Click
         Using fld As New FolderBrowserDialog()
-            fld.InitialDirectory = txtSourceFolder.Text
+            fld.SelectedPath = txtSourceFolder.Text
             If fld.ShowDialog() = DialogResult.OK Then
                 txtSourceFolder.Text = fld.SelectedPath
             End If
@@ -131,7 +131,7 @@ Public Class Form1
 
     Private Sub btnBrowseDestination_Click(sender As Object, e As EventArgs) Handles btnBrowseDestination.Click
         Using fld As New FolderBrowserDialog()
-            fld.InitialDirectory = GetDestRoot(txtDestinationFolder.Text)
+            fld.SelectedPath = GetDestRoot(txtDestinationFolder.Text)
             If fld.ShowDialog() = DialogResult.OK Then
                 txtDestinationFolder.Text = SetDestPath(fld.SelectedPath)
             End If
