@@ -80,7 +80,7 @@ Public Class Form1
                                     If targetFile.Directory.Exists = False Then
                                         targetFile.Directory.Create()
                                     End If
-                                    stream.Read(bytes, 0, CInt(entry.Size))
+                                    ICSharpCode.SharpZipLib.Core.StreamUtils.ReadFully(stream, bytes, 0, CInt(entry.Size))
                                     IO.File.WriteAllBytes(FileName, bytes)
                                 Catch ex As Exception
                                     Trace.TraceError(ex.ToString)
@@ -91,6 +91,8 @@ Public Class Form1
                     Next
                 End Using
             End Using
+        Else
+            result = False
         End If
         Return result
     End Function
@@ -145,6 +147,7 @@ Public Class Form1
     ''' </summary>
     Private Function SetDestPath(input As String) As String
         Dim result = input
+        If String.IsNullOrWhiteSpace(input) Then Return DefaultInstallFolder
         Dim dirInfo As New DirectoryInfo(input)
         If Not String.Equals(dirInfo.Name, DefaultInstallFolder, StringComparison.InvariantCultureIgnoreCase) Then
             result = Path.Combine(result, DefaultInstallFolder)

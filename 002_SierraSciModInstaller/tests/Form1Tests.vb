@@ -57,6 +57,10 @@ Public Class Form1Tests
         form.txtDestinationFolder.Text = Path.Combine(temp, "qfg1deluxe")
         form.txtSourceFolder.Focus()
         Assert.Equal(Path.Combine(temp, "qfg1deluxe"), form.txtDestinationFolder.Text)
+        form.txtDestinationFolder.Focus()
+        form.txtDestinationFolder.Text = ""
+        form.txtSourceFolder.Focus()
+        Assert.Equal("QFG1Deluxe", form.txtDestinationFolder.Text)
     End Sub
 
     <Fact>
@@ -98,6 +102,8 @@ Public Class Form1Tests
         Directory.CreateDirectory(Path.Combine(destination, "blocked.txt"))
         Assert.Equal({Overwrite, "There were errors extracting the game."}, Press(form.btnExtract, Answer("Yes"), Answer("OK")))
         Assert.Equal("mod", File.ReadAllText(Path.Combine(destination, "readme.txt")))
+        File.Delete(Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "data"))
+        Assert.Equal({Overwrite, "There were errors extracting the game."}, Press(form.btnExtract, Answer("Yes"), Answer("OK")))
     End Sub
 
     Private Sub StartExtract()
