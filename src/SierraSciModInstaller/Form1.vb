@@ -21,7 +21,7 @@ Public Class Form1
         Dim isValid As Boolean = True
         Dim resource_map As New FileInfo(Path.Combine(txtSourceFolder.Text, "resource.map"))
         If resource_map.Exists Then
-            isValid = Checkhash(resource_map.FullName)
+            isValid = CheckHash(resource_map.FullName)
         Else
             isValid = False
         End If
@@ -58,9 +58,8 @@ Public Class Form1
         Dim result As Boolean = True
         ' The "data" archive is looked up beside the executable rather than in the working
         ' directory.
-        Dim executingFile As String = Path.GetDirectoryName(Application.ExecutablePath)
-        Dim sourceFolder As String = "data"
-        Dim sourcePath As String = Path.Combine(executingFile, sourceFolder)
+        Dim executableFolder As String = Path.GetDirectoryName(Application.ExecutablePath)
+        Dim sourcePath As String = Path.Combine(executableFolder, "data")
         If File.Exists(sourcePath) Then
             Using fileStream As New FileStream(sourcePath, FileMode.Open, FileAccess.Read)
                 Using zipFile As New ZipFile(fileStream)
@@ -101,7 +100,7 @@ Public Class Form1
     ''' Returns False only when opening or hashing the file throws. The hash itself goes to the
     ''' trace log.
     ''' </summary>
-    Private Function Checkhash(inFile As String) As Boolean
+    Private Function CheckHash(inFile As String) As Boolean
         Dim result As Boolean = False
         Try
             Trace.TraceInformation(GetMD5Hash(inFile) + ": " + inFile)
