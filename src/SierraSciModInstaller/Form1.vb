@@ -39,7 +39,6 @@ Public Class Form1
         End If
 
         If isValid Then
-            isValid = False
             ' Files already in an existing folder are overwritten only where the archive has the
             ' same name. Other files are left in place.
             If Not targetFolder.Exists Then
